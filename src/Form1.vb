@@ -1043,9 +1043,11 @@ Public Class Form1
         Dim IdX As Single, IdY As Single, Ssx As Single, Ssy As Single, Sx As Single, Sy As Single
         Dim Xp As Single, Mg As Single, m As Single
         Xp = Val(TextBox1.Text)
+        ' PictureBox2 is AutoSize, but Mono does not size it while it is hidden.
+        PictureBox2.Size = PictureBox2.Image.Size
 
         ' Skl is image pixels per screen pixel under Zoom layout, taken from whichever axis limits
-        ' the fit. PictureBox2 is AutoSize, so its size is the image size.
+        ' the fit. PictureBox2's size is the image size.
         If PictureBox2.Height / PictureBox1.Height > PictureBox2.Width / PictureBox1.Width Then
             Skl = PictureBox2.Height / PictureBox1.Height
             IdY = Dy * Skl - 50
