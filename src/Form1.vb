@@ -94,7 +94,7 @@ Public Class Form1
             Button3.Enabled = True
 
             'タイトルをファイル名に置き換え
-            Ggl = Mid(OFD.FileName, InStrRev(OFD.FileName, "\") + 1)
+            Ggl = Mid(OFD.FileName, InStrRev(OFD.FileName, IO.Path.DirectorySeparatorChar) + 1)
 
             ' Keeps only the first 70 characters of the title, so repeated loads do not keep
             ' appending file names.
@@ -1125,8 +1125,8 @@ Public Class Form1
     End Sub
 
     Public Function JPG_GPS(FName As String) As PotoGPS
-        ' A name without a backslash returns x = 0 without opening anything.
-        If InStr(FName, "\") = 0 Then
+        ' A name without the folder separator returns x = 0 without opening anything.
+        If InStr(FName, IO.Path.DirectorySeparatorChar) = 0 Then
             JPG_GPS.x = 0 '"エラーpjg作動"
         Else
             Dim Dt As Short
