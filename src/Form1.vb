@@ -41,7 +41,8 @@ Public Class Form1
     Dim Y3(3) As Short
     Dim N As Short
     ''' <summary>
-    ''' L is set only at step 3 and reused at step 4, where 外接円 takes the angle as L / R.
+    ''' L is set at step 3, or at step 4 by 外接円's first pass when step 3 was measured as S (L is
+    ''' then 0), and reused at step 4, where 外接円 takes the angle as L / R.
     ''' </summary>
     Dim R As Single, L As Single, DL As Single
     Dim Rx As Short, Ry As Short
@@ -279,6 +280,7 @@ Public Class Form1
             If Stp = 2 Then
                 Stp = Stp + 1 : StpCol(Stp)
                 N = 0 : X3(0) = CShort(Xa) : Y3(0) = CShort(Ya)
+                L = 0
             ElseIf Stp = 3 Then
                 N = N + 1
                 X3(N) = CShort(Xa) : Y3(N) = CShort(Ya)
@@ -439,14 +441,16 @@ Public Class Form1
             m = (1 - cosa ^ 2) ^ 0.5
             R = te / m / 2
             Label14.Text = "半径＝" & Format(CInt(R), "#,### Pic:")
-            If Stp = 3 Then '2013/08/12
+            ' With step 3 measured as S, L is still 0 and this pass stands in for step 3.
+            Dim Stp3 As Boolean = (Stp = 3 Or L = 0)
+            If Stp3 Then '2013/08/12
                 L = t + tu
                 ' The law of cosines at the centre: c is the cosine of the angle that chord te
                 ' subtends, and d is that angle.
                 c = (2 * R ^ 2 - te ^ 2) / (2 * R ^ 2)   'cosθ/2
                 d = Math.Atan(((1 - c ^ 2) ^ 0.5) / c)  'TAN(θ/2)
             Else
-                ' At step 4, L from the step-3 pass is reused, so step 3 must have run first.
+                ' At step 4, L from the step-3 pass is reused.
                 d = L / R
             End If
 
@@ -551,8 +555,8 @@ Public Class Form1
             G = Graphics.FromImage(bmp_Img)
             G.DrawEllipse(Pens.Red, a - R, b - R, R * 2, R * 2)      '円を描く
 
-            If Stp = 3 Then
-                ' The scale is set only at step 3, in pixels per metre over hL minus the hidden
+            If Stp3 Then
+                ' The scale is set only with L, in pixels per metre over hL minus the hidden
                 ' length, and Static keeps it for step 4. It is stored as a Short, so it is
                 ' rounded: 500 px over 10.33 m gives 48. nHb(1) is the y of 0 m, below the base by
                 ' the hidden length.

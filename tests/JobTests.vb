@@ -245,6 +245,18 @@ Public Class JobTests
         f.NumericUpDown1.Value = 16
         Assert.Equal("たわみ量 = 395 mm", f.Label15.Text)
         Assert.Equal(4S, Member(f, "Stp"))
+
+        ' Back at step 2, type A after three S points is the circle through them as at step 3:
+        ' R = 5014, d = 0.0799, 10.83 × sin(d / 2) × 1000 / 3 = 144 mm; Defl = 10.83 / 400.4 ×
+        ' 5014 × 3 = 407, w = 1.253. The first measurement's L (404.5) would give 146 mm.
+        Press(f.Button4)
+        f.NumericUpDown1.Value = 13
+        f.Check3.Checked = False
+        f.RadioButton8.Checked = True
+        Click(f, 516, 100) : Click(f, 504, 300) : Click(f, 500, 500)
+        f.RadioButton4.Checked = True
+        Assert.Equal("たわみ量 = 144 mm", f.Label15.Text)
+        Assert.Equal("荷重＝ 107%", f.Label13.Text)
     End Sub
 
     <Fact>
