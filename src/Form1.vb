@@ -41,6 +41,10 @@ Public Class Form1
     Dim Y3(3) As Short
     Dim N As Short
     ''' <summary>
+    ''' Nb is the index of the base point of the last measurement: 2 for three points, 3 for four.
+    ''' </summary>
+    Dim Nb As Short
+    ''' <summary>
     ''' L is set at step 3, or at step 4 by 外接円's first pass when step 3 was measured as S (L is
     ''' then 0), and reused at step 4, where 外接円 takes the angle as L / R.
     ''' </summary>
@@ -288,12 +292,14 @@ Public Class Form1
                 ' RadioButton8 and Check3 are checked. With RadioButton8 checked and Check3
                 ' unchecked, this N = 2 test fires first and N never reaches 3.
                 If N = 2 And (RadioButton8.Checked = False Or Check3.Checked = False) Then
+                    Nb = N
                     外接円()  '測定処理へ
                     Stp = Stp + 1 : StpCol(Stp)
                     ' -1 so the next click increments N to 0.
                     N = -1
                 End If
                 If N = 3 And RadioButton8.Checked Then
+                    Nb = N
                     外接円S3()  '測定処理へ
                     Stp = Stp + 1 : StpCol(Stp)
                     N = -1
@@ -303,6 +309,7 @@ Public Class Form1
                 X3(N) = CShort(Xa) : Y3(N) = CShort(Ya)
                 ' Step 4 recomputes on every third click and stays at step 4.
                 If N = 2 Then
+                    Nb = N
                     外接円()  '測定処理へ
                     N = -1
                 End If
@@ -402,9 +409,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Fits a circle through points 0 (top), 1 (middle) and 2 (base). It turns the bend into
+    ''' Fits a circle through points 0 (top), 1 (middle) and Nb (base). It turns the bend into
     ''' deflection in mm and a load ratio for the chosen pole type. With RadioButton8 checked, it
-    ''' hands off to 外接円S instead.
+    ''' hands off to 外接円S instead, or to 外接円S3 when four points are held.
     ''' </summary>
     Private Sub 外接円()
         Dim a As Single, b As Single, c As Single, d As Single
@@ -415,7 +422,9 @@ Public Class Form1
         Dim i As Short, EllpWd As Short
 
         Static nHb(1) As Short
-        If RadioButton8.Checked Then
+        If RadioButton8.Checked And Nb = 3 Then
+            外接円S3()
+        ElseIf RadioButton8.Checked Then
             外接円S()  'S細径 ３次式
         Else
             If RadioButton1.Checked Then
@@ -430,9 +439,9 @@ Public Class Form1
                 hL = NumericUpDown1.Value
             End If
 
-            te = ((X3(0) - X3(2)) ^ 2 + (Y3(0) - Y3(2)) ^ 2) ^ 0.5
+            te = ((X3(0) - X3(Nb)) ^ 2 + (Y3(0) - Y3(Nb)) ^ 2) ^ 0.5
             tu = ((X3(0) - X3(1)) ^ 2 + (Y3(0) - Y3(1)) ^ 2) ^ 0.5
-            t = ((X3(1) - X3(2)) ^ 2 + (Y3(1) - Y3(2)) ^ 2) ^ 0.5
+            t = ((X3(1) - X3(Nb)) ^ 2 + (Y3(1) - Y3(Nb)) ^ 2) ^ 0.5
             ' The law of cosines gives the angle at point 1, and R = te / (2 sin) is the
             ' circumradius in pixels. Example: (0,0), (30,100) and (0,200) give tu = t = 104.4, te
             ' = 200, cos = -0.835, sin = 0.550 and R = 181.8. Collinear points give sin 0 and an
@@ -540,10 +549,10 @@ Public Class Form1
             '中心座標計算
             te = (-(X3(0) - X3(1))) / (Y3(0) - Y3(1))            '１－２点の中点と３－４点の中点を結ぶ垂線の式を作る  y=te*x+tu
             tu = (Y3(0) + Y3(1)) / 2 - te * (X3(0) + X3(1)) / 2
-            t = (-(X3(1) - X3(2))) / (Y3(1) - Y3(2))
-            d = (Y3(1) + Y3(2)) / 2 - t * (X3(1) + X3(2)) / 2
-            ' Intersects the perpendicular bisectors of 0–1 and 1–2. Points 0 and 1, and points 1
-            ' and 2, must differ in Y, or a slope divides by zero.
+            t = (-(X3(1) - X3(Nb))) / (Y3(1) - Y3(Nb))
+            d = (Y3(1) + Y3(Nb)) / 2 - t * (X3(1) + X3(Nb)) / 2
+            ' Intersects the perpendicular bisectors of 0–1 and 1–Nb. Points 0 and 1, and points 1
+            ' and Nb, must differ in Y, or a slope divides by zero.
             a = (d - tu) / (te - t)    '中点を求める
             b = te * a + tu
 
@@ -560,8 +569,8 @@ Public Class Form1
                 ' length, and Static keeps it for step 4. It is stored as a Short, so it is
                 ' rounded: 500 px over 10.33 m gives 48. nHb(1) is the y of 0 m, below the base by
                 ' the hidden length.
-                nHb(0) = (Y3(2) - Y3(0)) / (hL - NumericUpDown2.Value)
-                nHb(1) = Y3(2) + nHb(0) * NumericUpDown2.Value
+                nHb(0) = (Y3(Nb) - Y3(0)) / (hL - NumericUpDown2.Value)
+                nHb(1) = Y3(Nb) + nHb(0) * NumericUpDown2.Value
             End If
             For i = 0 To Int(hL)
                 G.DrawString(i & "m", TextBox2.Font, Brushes.Orange, PictureBox1.Width / 2, nHb(1) - nHb(0) * i)

@@ -257,6 +257,22 @@ Public Class JobTests
         f.RadioButton4.Checked = True
         Assert.Equal("たわみ量 = 144 mm", f.Label15.Text)
         Assert.Equal("荷重＝ 107%", f.Label13.Text)
+        ' Four S points (SlenderPoleThreeAndFourPoints) stay the cubic: 16 m stands 13.5 m, and at
+        ' h = 13.25 m, R = 294.4 px, I = 34.20 px, 34.20 / 3 × 0.045 = 0.513 m; w = 513 / 936.6.
+        f = Stretched()
+        f.RadioButton8.Checked = True
+        Click(f, 536, 200) : Click(f, 512, 300) : Click(f, 502, 400) : Click(f, 500, 500)
+        f.NumericUpDown1.Value = 16
+        Assert.Equal("たわみ量 = 513 mm", f.Label15.Text)
+        Assert.Equal("荷重＝ 70%", f.Label13.Text)
+        ' Type A: the circle through the top, the first middle point and the base, R = 864.7,
+        ' L = 303.2. S let go sets L, then A takes d = L / R: 10.83 × sin(d / 2) × 1000 / 3 = 630 mm.
+        ' Defl = 10.83 / 303.2 × 864.7 × 3 = 92.7, w = 5.502.
+        f.NumericUpDown1.Value = 13
+        f.RadioButton4.Checked = True
+        Assert.Equal("半径＝865 Pic: 93 m", f.Label14.Text)
+        Assert.Equal("たわみ量 = 630 mm", f.Label15.Text)
+        Assert.Equal("荷重＝ 203%", f.Label13.Text)
     End Sub
 
     <Fact>
