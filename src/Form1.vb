@@ -603,10 +603,14 @@ Public Class Form1
         Dim Ax(), Ay(), Aa() As Double
         Dim Fg1(0 To 20) As Point
         Static N3(1) As Short
-        If Val(NumericUpDown1.Value) <= 15 Then
-            hL = Val(NumericUpDown1.Value) * 5 / 6
+        If RadioButton1.Checked Then
+            If Val(NumericUpDown1.Value) <= 15 Then
+                hL = Val(NumericUpDown1.Value) * 5 / 6
+            Else
+                hL = Val(NumericUpDown1.Value) - 5 / 2
+            End If
         Else
-            hL = Val(NumericUpDown1.Value) - 5 / 2
+            hL = Val(NumericUpDown1.Value)
         End If
 
         ReDim E(6), EE(20)

@@ -273,6 +273,12 @@ Public Class JobTests
         Assert.Equal("半径＝865 Pic: 93 m", f.Label14.Text)
         Assert.Equal("たわみ量 = 630 mm", f.Label15.Text)
         Assert.Equal("荷重＝ 203%", f.Label13.Text)
+        ' S again, with 地上部分の長さ: 13 m above ground; at h = 12.75 m, I = 34.13 px, 0.493 m,
+        ' and w = 493 / 856.6.
+        f.RadioButton2.Checked = True
+        f.RadioButton8.Checked = True
+        Assert.Equal("たわみ量 = 493 mm", f.Label15.Text)
+        Assert.Equal("荷重＝ 72%", f.Label13.Text)
     End Sub
 
     <Fact>
