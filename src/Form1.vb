@@ -393,7 +393,7 @@ Public Class Form1
             PictureBox1.Image = Nothing
             Panel1.BackgroundImage = PictureBox2.Image
         ElseIf Stp = 3 Then
-            Stp = Stp - 1
+            Stp = Stp - 1 : StpCol(Stp)
         ElseIf Stp = 4 Then
             Stp = 2 : StpCol(Stp)
             PictureBox1.Image = Nothing
@@ -1467,7 +1467,7 @@ Firstxr:
                 PictureBox1.Image = Nothing
                 Panel1.BackgroundImage = PictureBox2.Image
             ElseIf Stp = 3 Then
-                Stp = Stp - 1
+                Stp = Stp - 1 : StpCol(Stp)
             ElseIf Stp = 4 Then
                 Stp = 2 : StpCol(Stp)
                 PictureBox1.Image = Nothing
