@@ -214,6 +214,7 @@ Public Class Form1
             Dim G As Graphics = PictureBox1.CreateGraphics
             Dim P As New Pen(Color.Red, 2)               '色、幅を指定
             G.DrawLine(P, Dx, Dy, Xa, Ya)
+            G.Dispose() : P.Dispose()
         ElseIf MogBtn And Dx = 0 And Stp = 1 Then  'マウス左ボタン押下開始
             XLine.X = Xa
             XLine.Y = Ya
@@ -226,6 +227,7 @@ Public Class Form1
             Dim G As Graphics = PictureBox1.CreateGraphics
             Dim P As New Pen(Color.Red, 2)               '色、幅を指定
             G.DrawLine(P, Dx, Dy, Xa, Ya)
+            G.Dispose() : P.Dispose()
             XLine_Vew()
 
         End If
@@ -259,6 +261,7 @@ Public Class Form1
                 G.DrawLine(P, X3(3), Y3(3), X3(2), Y3(2))
                 G.DrawLine(P, X3(N), Y3(N), Xa, Ya)
             End If
+            G.Dispose() : P.Dispose()
         End If
     End Sub
 
@@ -1411,6 +1414,7 @@ Firstxr:
         G.DrawLine(Vp, XLine.X - 15, XLine.Y - 0, XLine.X + 15, XLine.Y - 0)
         G.DrawLine(Vp, XLine.X, XLine.Y - 15, XLine.X, XLine.Y + 15)
         G.Dispose()
+        Vp.Dispose()
     End Sub
 
     Private Sub PictureBox1_Move(sender As Object, e As EventArgs) Handles PictureBox1.Move
