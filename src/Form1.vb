@@ -827,8 +827,8 @@ Public Class Form1
         te = (E(2).I / E(2).R - E(1).I / E(1).R) / (E(2).R - E(1).R)
         tu = E(1).I / E(1).R - E(1).R * te
 
-        T2.R = (1 - tu ^ 2) ^ 0.5      'cos
-        T2.I = -(tu * T2.R) / 1 'sin =-係数b(θb=Atan(b))
+        T2.R = 1 / ((1 + tu ^ 2) ^ 0.5)      'cos
+        T2.I = -tu / ((1 + tu ^ 2) ^ 0.5) 'sin =-係数b(θb=Atan(b))
 
         For EllpWd = 0 To 20
             T3.R = E(2).R / 20 * (EllpWd)                               '接線座標(0～５)に逆座標変換
