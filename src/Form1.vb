@@ -1149,23 +1149,17 @@ Public Class Form1
         If InStr(FName, IO.Path.DirectorySeparatorChar) = 0 Then
             JPG_GPS.x = 0 '"エラーpjg作動"
         Else
-            Dim Dt As Short
             Dim Jdat As String = "                          ",
-                Both As String = "  ",
-                Ahd As Integer,
-                Son As Short,
-                J0 As Integer,
-                i As Integer,
-                Hx As Integer,
-                Tgc As Jtag,
+                ByteOrder As String = "  ",
                 IFD0 As Integer,
+                EntryCount As Short,
+                i As Integer,
+                Tgc As Jtag,
                 GPS As Integer,
-                DfD As Integer,
+                Longitude As Integer,
                 Latitude As Integer,
-                Longtitue As Integer,
-                B(3) As Byte,
-                Itude(1) As Double,
-                Ido(1) As Double,
+                緯度(1) As Double,
+                経度(1) As Double,
                 W(5) As Integer, j As Integer
 
             JPG_GPS.x = 0
@@ -1193,24 +1187,24 @@ Public Class Form1
             ' Position 13 + i is byte 12 + i, the TIFF header right after "Exif" and two zero
             ' bytes. "II" is little-endian, which FileGet reads natively. With "MM", every Short
             ' and Integer must be swapped with CBLB_Int and CBLB_Long.
-            FileGet(1, Both, 13 + i)       '向きチェック
-            If Both = "II" Then
+            FileGet(1, ByteOrder, 13 + i)       '向きチェック
+            If ByteOrder = "II" Then
                 'オフセット住所
-                FileGet(1, Ahd, 17 + i)
-                ' 17 + Ahd - 4 equals 13 + Ahd. That is the two-byte entry count of IFD0, whose
-                ' offset Ahd is relative to the TIFF header. The entries follow at 15 + Ahd in
+                FileGet(1, IFD0, 17 + i)
+                ' 17 + IFD0 - 4 equals 13 + IFD0. That is the two-byte entry count of IFD0, whose
+                ' offset IFD0 is relative to the TIFF header. The entries follow at 15 + IFD0 in
                 ' 12-byte steps.
-                FileGet(1, Son, 17 + Ahd - 4 + i)
-                For j = 0 To Son - 1
+                FileGet(1, EntryCount, 17 + IFD0 - 4 + i)
+                For j = 0 To EntryCount - 1
                     '①Jpgを調べて呼出し位置Offset              '恒数　2    
-                    FileGet(1, Tgc, 17 + Ahd - 2 + j * 12 + i)
+                    FileGet(1, Tgc, 17 + IFD0 - 2 + j * 12 + i)
                     ' Tag 34853 (hex 8825) is the EXIF pointer to the GPS IFD. Dt1 holds that
                     ' IFD's offset from the TIFF header.
                     If Sdd16(Tgc.Tg0) = 34853 Then GPS = Tgc.Dt1
                 Next
                 '③Jpgを調べて位置Offset              '恒数　2    
                 If GPS > 0 Then
-                    Latitude = 0 : DfD = 0 '測地系NS,EO
+                    Latitude = 0 : Longitude = 0 '測地系NS,EO
                     ' Reads 27 entries at fixed 12-byte steps from 15 + GPS without reading the
                     ' entry count. Tags 2 and 4 are GPSLatitude and GPSLongitude, and each Dt1 is
                     ' an offset to three RATIONALs.
@@ -1219,7 +1213,7 @@ Public Class Form1
                         If Sdd16(Tgc.Tg0) = 2 And Latitude = 0 Then
                             Latitude = Tgc.Dt1 '北・緯度（Latitude)
                         ElseIf Sdd16(Tgc.Tg0) = 4 Then
-                            DfD = Tgc.Dt1
+                            Longitude = Tgc.Dt1
                             If Latitude > 0 Then Exit For
                         End If
                     Next
@@ -1230,23 +1224,23 @@ Public Class Form1
                     ' seconds.
                     FileGet(1, W, 13 + Latitude + i, , False)
                     ' Example: 43/1, 3/1 and 3000/100 give 43 + 3/60 + 30/3600 = 43.0583.
-                    Itude(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
-                    FileGet(1, W, 13 + DfD + i, , False)
-                    Ido(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
+                    緯度(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
+                    FileGet(1, W, 13 + Longitude + i, , False)
+                    経度(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
                 Else
                     FileClose(1)
                     JPG_GPS.x = 0
                     Exit Function
                 End If
-            ElseIf Both = "MM" Then
+            ElseIf ByteOrder = "MM" Then
                 'オフセット住所
-                FileGet(1, Ahd, 17 + i)
-                Ahd = CBLB_Long(Ahd)
-                FileGet(1, Son, 17 + Ahd - 4 + i)
-                Son = CBLB_Int(Son)
-                For j = 0 To Son - 1
+                FileGet(1, IFD0, 17 + i)
+                IFD0 = CBLB_Long(IFD0)
+                FileGet(1, EntryCount, 17 + IFD0 - 4 + i)
+                EntryCount = CBLB_Int(EntryCount)
+                For j = 0 To EntryCount - 1
                     '①Jpgを調べて呼出し位置Offset              '恒数　2    
-                    FileGet(1, Tgc, 17 + Ahd - 2 + j * 12 + i)
+                    FileGet(1, Tgc, 17 + IFD0 - 2 + j * 12 + i)
                     Tgc.Tg0 = CBLB_Int(Tgc.Tg0) : Tgc.Dt0 = CBLB_Long(Tgc.Dt0) : Tgc.Tg1 = CBLB_Int(Tgc.Tg1) : Tgc.Dt1 = CBLB_Long(Tgc.Dt1)
                     If Sdd16(Tgc.Tg0) = 34853 Then GPS = Tgc.Dt1
                     '③Jpgを調べて位置Offset              '恒数　2    
@@ -1257,8 +1251,8 @@ Public Class Form1
                         Tgc.Tg0 = CBLB_Int(Tgc.Tg0) : Tgc.Dt0 = CBLB_Long(Tgc.Dt0) : Tgc.Tg1 = CBLB_Int(Tgc.Tg1) : Tgc.Dt1 = CBLB_Long(Tgc.Dt1)
                         If Sdd16(Tgc.Tg0) = 2 And Latitude = 0 Then
                             Latitude = Tgc.Dt1 '北・緯度（Latitude)
-                        ElseIf Sdd16(Tgc.Tg0) = 4 And DfD = 0 Then
-                            DfD = Tgc.Dt1    '東・経度（Longtitue)
+                        ElseIf Sdd16(Tgc.Tg0) = 4 And Longitude = 0 Then
+                            Longitude = Tgc.Dt1    '東・経度（Longitude)
                         End If
                     Next
                 End If
@@ -1267,12 +1261,12 @@ Public Class Form1
                     For j = 0 To 5
                         W(j) = CBLB_Long(W(j))
                     Next
-                    Itude(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
-                    FileGet(1, W, 13 + DfD + i, , False)
+                    緯度(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
+                    FileGet(1, W, 13 + Longitude + i, , False)
                     For j = 0 To 5
                         W(j) = CBLB_Long(W(j))
                     Next
-                    Ido(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
+                    経度(0) = W(0) / W(1) + W(2) / W(3) / 60 + W(4) / W(5) / 3600
                 Else
                     FileClose(1)
                     JPG_GPS.x = 0
@@ -1286,8 +1280,8 @@ Firstxr:
             FileClose(1)
 
             'GPSデータからＧｏｏｇｌｅ緯度・経度の表現に変更
-            JPG_GPS.x = Ido(0)
-            JPG_GPS.y = Itude(0)
+            JPG_GPS.x = 経度(0)
+            JPG_GPS.y = 緯度(0)
         End If
     End Function
 
