@@ -27,7 +27,6 @@ Public Class Form1
     ''' </summary>
     Dim Dx As Short, Dy As Short   '画像座標
     Dim Ux As Short, Uy As Short
-    Dim YBi As Short                        '拡大倍率
     ''' <summary>
     ''' Stp is the step: 0 no image, 1 marking the top and base, 2 stretched view, 3 measuring
     ''' points, 4 local re-measure. StpCol also handles 5.
@@ -49,7 +48,6 @@ Public Class Form1
     ''' then 0), and reused at step 4, where 外接円 takes the angle as L / R.
     ''' </summary>
     Dim R As Single, L As Single, DL As Single
-    Dim Rx As Short, Ry As Short
     Dim Dxy As Short = 50
     Structure Line
         Dim Visible As Boolean
@@ -419,10 +417,10 @@ Public Class Form1
     Private Sub 外接円()
         Dim a As Single, b As Single, c As Single, d As Single
         Dim te As Single, tu As Single, t As Single
-        Dim cosa As Single, hL As Single, Lxy As Single
+        Dim cosa As Single, hL As Single
         Dim Weight As Single, Defl As Single, R1 As Single
         Dim Fg(0 To 3) As Single, m As Single
-        Dim i As Short, EllpWd As Short
+        Dim i As Short
 
         Static nHb(1) As Short
         If RadioButton8.Checked And Nb = 3 Then
@@ -593,12 +591,11 @@ Public Class Form1
     ''' </summary>
     Private Sub 外接円S3()
         Dim hL As Single, c As Single
-        Dim te As Single, U As Single, t As Single
         ' This R shadows the form's R, so the radius kept for step 4 is not touched.
         Dim R As Single
-        Dim Weight As Single, Defl As Single, R1 As Single
+        Dim Weight As Single, R1 As Single
         Dim Fg(0 To 3) As Single
-        Dim i As Short, EllpWd As Short, txt() As String
+        Dim i As Short
 
         Dim Fx As Single, FY As Single, EL As Single
         Dim EE(), E() As Complex '複素数
@@ -623,25 +620,25 @@ Public Class Form1
         E(2).R = -(Y3(1) - Y3(3)) : E(2).I = X3(1) - X3(3)
         E(3).R = -(Y3(0) - Y3(3)) : E(3).I = X3(0) - X3(3)
         Ax(0) = 0.0# : Ay(0) = 0.0#
-        For EllpWd = 1 To 3
-            Ax(EllpWd) = E(EllpWd).R
-            Ay(EllpWd) = E(EllpWd).I
+        For i = 1 To 3
+            Ax(i) = E(i).R
+            Ay(i) = E(i).I
         Next
         Foln3(Ax, Ay, Aa)
 
         ' Extra length below the base for the hidden part, in pixels. Example: top 600 px up, hL
         ' 10.83 and hidden 0.5 give 600 × 10.83 / 10.33 - 600 = 29.
         Fx = E(3).R * hL / (hL - NumericUpDown2.Value) - E(3).R     '描画Ｘ上限
-        For EllpWd = 0 To 20
-            EL = (E(3).R + Fx) / 20 * (EllpWd) - Fx             '描画Ｘ座標
+        For i = 0 To 20
+            EL = (E(3).R + Fx) / 20 * i - Fx             '描画Ｘ座標
             ' Point holds Integers, so each coordinate is rounded to whole pixels here.
-            Fg1(EllpWd).Y = E(0).R - EL                         '描画Ｘ座標変換
+            Fg1(i).Y = E(0).R - EL                         '描画Ｘ座標変換
             FY = Aa(3) * EL ^ 3 + Aa(2) * EL ^ 2 + Aa(1) * EL        '描画Ｙ
-            Fg1(EllpWd).X = E(0).I + FY      '描画Ｙ座標変換
-            EE(EllpWd).R = EL : EE(EllpWd).I = -FY
-            If EllpWd = 0 Then T1.R = EL : T1.I = -FY
-            EE(EllpWd).R = EE(EllpWd).R - T1.R
-            EE(EllpWd).I = EE(EllpWd).I - T1.I
+            Fg1(i).X = E(0).I + FY      '描画Ｙ座標変換
+            EE(i).R = EL : EE(i).I = -FY
+            If i = 0 Then T1.R = EL : T1.I = -FY
+            EE(i).R = EE(i).R - T1.R
+            EE(i).I = EE(i).I - T1.I
         Next
 
         '座標に変換
@@ -662,19 +659,19 @@ Public Class Form1
         E(2).R = -(Y3(1) - E(0).R) : E(2).I = X3(1) - E(0).I
         E(3).R = -(Y3(0) - E(0).R) : E(3).I = X3(0) - E(0).I
         Ax(0) = 0.0# : Ay(0) = 0.0#
-        For EllpWd = 1 To 3
-            Ax(EllpWd) = E(EllpWd).R
-            Ay(EllpWd) = E(EllpWd).I
+        For i = 1 To 3
+            Ax(i) = E(i).R
+            Ay(i) = E(i).I
         Next
         Foln3(Ax, Ay, Aa)                                         '近似直線座標の再近似
         T2.R = 1 / ((1 + Aa(1) ^ 2) ^ 0.5)      'cos
         T2.I = -Aa(1) / ((1 + Aa(1) ^ 2) ^ 0.5) 'sin =-係数b(θb=Atan(b))
-        For EllpWd = 0 To 20
-            T1.R = E(3).R / 20 * (EllpWd)                               '接線座標(0～５)に逆座標変換
+        For i = 0 To 20
+            T1.R = E(3).R / 20 * i                               '接線座標(0～５)に逆座標変換
             T1.I = Aa(3) * T1.R ^ 3 + Aa(2) * T1.R ^ 2 + Aa(1) * T1.R '近似座標(0,0)とする
             T3 = iPro(T1, T2)                                 '回転座標(θ=-θb)
-            Fg1(EllpWd).Y = E(0).R - T3.R   '描画Ｘ座標変換
-            Fg1(EllpWd).X = E(0).I + T3.I   '描画Ｙ座標変換
+            Fg1(i).Y = E(0).R - T3.R   '描画Ｘ座標変換
+            Fg1(i).X = E(0).I + T3.I   '描画Ｙ座標変換
         Next
 
         G.DrawLines(Pens.Blue, Fg1)
@@ -683,16 +680,16 @@ Public Class Form1
         E(4) = iPro(E(1), T2)
         E(5) = iPro(E(2), T2)
         E(6) = iPro(E(3), T2)
-        For EllpWd = 1 To 3
-            Ax(EllpWd) = E(EllpWd + 3).R
-            Ay(EllpWd) = E(EllpWd + 3).I
+        For i = 1 To 3
+            Ax(i) = E(i + 3).R
+            Ay(i) = E(i + 3).I
         Next
         Foln3(Ax, Ay, Aa)                                ' E(o)(0,0),E(4),E(5),E(6)新座標データ
-        For EllpWd = 1 To 20
-            EL = E(6).R / 20 * (EllpWd)            '描画Ｘ座標
-            Fg1(EllpWd).Y = Fg1(0).Y - EL          '描画Ｘ座標変換
+        For i = 1 To 20
+            EL = E(6).R / 20 * i            '描画Ｘ座標
+            Fg1(i).Y = Fg1(0).Y - EL          '描画Ｘ座標変換
             FY = Aa(3) * EL ^ 3 + Aa(2) * EL ^ 2 + Aa(1) * EL     '描画Ｙ
-            Fg1(EllpWd).X = Fg1(0).X + FY          '描画Ｙ座標変換
+            Fg1(i).X = Fg1(0).X + FY          '描画Ｙ座標変換
         Next
         G.DrawLines(Pens.Green, Fg1)                     '新直線軸描画
         ' Metres per pixel along the pole: hL over the top's height in pixels.
@@ -706,9 +703,9 @@ Public Class Form1
         E(4).R = E(1).R * R
         E(5).R = E(2).R * R
         E(6).R = E(3).R * R
-        For EllpWd = 1 To 3
-            Ax(EllpWd) = E(EllpWd + 3).R
-            Ay(EllpWd) = E(EllpWd + 3).I
+        For i = 1 To 3
+            Ax(i) = E(i + 3).R
+            Ay(i) = E(i + 3).I
         Next
         Foln3(Ax, Ay, Aa)
         ' (1, -b) / √(1 + b²) has length 1 and angle -atan(b), where b is the linear coefficient.
@@ -718,9 +715,9 @@ Public Class Form1
         E(4) = iPro(E(4), T2)
         E(5) = iPro(E(5), T2)
         E(6) = iPro(E(6), T2)
-        For EllpWd = 1 To 3
-            Ax(EllpWd) = E(EllpWd + 3).R
-            Ay(EllpWd) = E(EllpWd + 3).I
+        For i = 1 To 3
+            Ax(i) = E(i + 3).R
+            Ay(i) = E(i + 3).I
         Next
 
         Foln3(Ax, Ay, Aa)                                ' E(o)(0,0),E(4),E(5),E(6)新座標データ
@@ -738,8 +735,8 @@ Public Class Form1
             N3(0) = (Fg1(0).Y - Fg1(20).Y) / hL '勾配
             N3(1) = Fg1(0).Y
         End If
-        For EllpWd = 0 To Int(hL)
-            G.DrawString(EllpWd & "m", TextBox2.Font, Brushes.Orange, PictureBox1.Width / 2 + 20, N3(1) - N3(0) * EllpWd - 10)
+        For i = 0 To Int(hL)
+            G.DrawString(i & "m", TextBox2.Font, Brushes.Orange, PictureBox1.Width / 2 + 20, N3(1) - N3(0) * i - 10)
         Next
         G.Dispose()
         PictureBox1.Image = bmp_Img
@@ -768,10 +765,10 @@ Public Class Form1
     ''' </summary>
     Private Sub 外接円S()
         Dim hL As Single, c As Single
-        Dim te As Single, tu As Single, t As Single, R As Single
-        Dim Weight As Single, Defl As Single, R1 As Single
+        Dim te As Single, tu As Single, R As Single
+        Dim Weight As Single, R1 As Single
         Dim Fg(0 To 3) As Single
-        Dim i As Short, EllpWd As Short, txt() As String
+        Dim i As Short
         Dim Fx As Single, FY As Single, EL As Single
         Dim EE(), E() As Complex '複素数
         Dim T1, T2, T3, T4 As Complex   '複素数
@@ -796,15 +793,15 @@ Public Class Form1
         te = (E(2).I / E(2).R - E(1).I / E(1).R) / (E(2).R - E(1).R)
         tu = E(1).I / E(1).R - E(1).R * te
         Fx = E(2).R * hL / (hL - NumericUpDown2.Value) - E(2).R     '描画Ｘ上限
-        For EllpWd = 0 To 20
-            EL = (E(2).R + Fx) / 20 * (EllpWd) - Fx             '描画Ｘ座標
-            Fg1(EllpWd).Y = E(0).R - EL                         '描画Ｘ座標変換
+        For i = 0 To 20
+            EL = (E(2).R + Fx) / 20 * i - Fx             '描画Ｘ座標
+            Fg1(i).Y = E(0).R - EL                         '描画Ｘ座標変換
             FY = te * EL ^ 2 + tu * EL        '描画Ｙ
-            Fg1(EllpWd).X = E(0).I + FY      '描画Ｙ座標変換
-            EE(EllpWd).R = EL : EE(EllpWd).I = FY
-            If EllpWd = 0 Then T1.R = EL : T1.I = FY
-            EE(EllpWd).R = EE(EllpWd).R - T1.R
-            EE(EllpWd).I = EE(EllpWd).I - T1.I
+            Fg1(i).X = E(0).I + FY      '描画Ｙ座標変換
+            EE(i).R = EL : EE(i).I = FY
+            If i = 0 Then T1.R = EL : T1.I = FY
+            EE(i).R = EE(i).R - T1.R
+            EE(i).I = EE(i).I - T1.I
 
         Next
 
@@ -830,17 +827,17 @@ Public Class Form1
         T2.R = 1 / ((1 + tu ^ 2) ^ 0.5)      'cos
         T2.I = -tu / ((1 + tu ^ 2) ^ 0.5) 'sin =-係数b(θb=Atan(b))
 
-        For EllpWd = 0 To 20
-            T3.R = E(2).R / 20 * (EllpWd)                               '接線座標(0～５)に逆座標変換
+        For i = 0 To 20
+            T3.R = E(2).R / 20 * i                               '接線座標(0～５)に逆座標変換
             T3.I = te * T3.R ^ 2 + tu * T3.R         '近似座標(0,0)とする
             T4 = iPro(T3, T2)                                 '回転座標(θ=-θb)
-            Fg1(EllpWd).Y = E(0).R - T4.R   '描画Ｘ座標変換
-            Fg1(EllpWd).X = E(0).I + T4.I   '描画Ｙ座標変換
+            Fg1(i).Y = E(0).R - T4.R   '描画Ｘ座標変換
+            Fg1(i).X = E(0).I + T4.I   '描画Ｙ座標変換
             ' On the first point, T1 becomes the offset from the red curve's start, and
             ' subtracting it makes the blue curve start exactly there.
-            If EllpWd = 0 Then T1.R = Fg1(0).Y - T1.R : T1.I = Fg1(0).X - T1.I
-            Fg1(EllpWd).Y = Fg1(EllpWd).Y - T1.R
-            Fg1(EllpWd).X = Fg1(EllpWd).X - T1.I
+            If i = 0 Then T1.R = Fg1(0).Y - T1.R : T1.I = Fg1(0).X - T1.I
+            Fg1(i).Y = Fg1(i).Y - T1.R
+            Fg1(i).X = Fg1(i).X - T1.I
         Next
         G.DrawLines(Pens.Blue, Fg1)
 
@@ -849,11 +846,11 @@ Public Class Form1
         E(4) = iPro(E(2), T2)
         te = (E(4).I / E(4).R - E(3).I / E(3).R) / (E(4).R - E(3).R)
         tu = E(3).I / E(3).R - E(3).R * te
-        For EllpWd = 1 To 20
-            EL = E(4).R / 20 * (EllpWd)            '描画Ｘ座標
-            Fg1(EllpWd).Y = Fg1(0).Y - EL          '描画Ｘ座標変換
+        For i = 1 To 20
+            EL = E(4).R / 20 * i            '描画Ｘ座標
+            Fg1(i).Y = Fg1(0).Y - EL          '描画Ｘ座標変換
             FY = te * EL ^ 2 + tu * EL     '描画Ｙ
-            Fg1(EllpWd).X = Fg1(0).X + FY          '描画Ｙ座標変換
+            Fg1(i).X = Fg1(0).X + FY          '描画Ｙ座標変換
         Next
         G.DrawLines(Pens.Green, Fg1)                     '新直線軸描画
         R = hL / E(2).R
@@ -885,8 +882,8 @@ Public Class Form1
             N3(0) = (Fg1(0).Y - Fg1(20).Y) / hL '勾配
             N3(1) = Fg1(0).Y
         End If
-        For EllpWd = 0 To Int(hL)
-            G.DrawString(EllpWd & "m", TextBox2.Font, Brushes.Orange, PictureBox1.Width / 2 + 20, N3(1) - N3(0) * EllpWd - 10)
+        For i = 0 To Int(hL)
+            G.DrawString(i & "m", TextBox2.Font, Brushes.Orange, PictureBox1.Width / 2 + 20, N3(1) - N3(0) * i - 10)
         Next
         G.Dispose()
         PictureBox1.Image = bmp_Img
@@ -1060,7 +1057,7 @@ Public Class Form1
     ''' </summary>
     Private Sub 拡大()
         Dim Skl As Single, X0 As Single, Y0 As Single
-        Dim IdX As Single, IdY As Single, Ssx As Single, Ssy As Single, Sx As Single, Sy As Single
+        Dim IdX As Single, IdY As Single, Ssx As Single, Ssy As Single
         Dim Xp As Single, Mg As Single, m As Single
         Xp = Val(TextBox1.Text)
         ' PictureBox2 is AutoSize, but Mono does not size it while it is hidden.
