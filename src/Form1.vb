@@ -604,13 +604,13 @@ Public Class Form1
         Dim Fg1(0 To 20) As Point
         Static N3(1) As Short
         If RadioButton1.Checked Then
-            If Val(NumericUpDown1.Value) <= 15 Then
-                hL = Val(NumericUpDown1.Value) * 5 / 6
+            If NumericUpDown1.Value <= 15 Then
+                hL = NumericUpDown1.Value * 5 / 6
             Else
-                hL = Val(NumericUpDown1.Value) - 5 / 2
+                hL = NumericUpDown1.Value - 5 / 2
             End If
         Else
-            hL = Val(NumericUpDown1.Value)
+            hL = NumericUpDown1.Value
         End If
 
         ReDim E(6), EE(20)
@@ -775,13 +775,13 @@ Public Class Form1
         Dim Fg1(0 To 20) As Point
         Static N3(1) As Short
         If RadioButton1.Checked Then
-            If Val(NumericUpDown1.Value) <= 15 Then
-                hL = Val(NumericUpDown1.Value) * 5 / 6
+            If NumericUpDown1.Value <= 15 Then
+                hL = NumericUpDown1.Value * 5 / 6
             Else
-                hL = Val(NumericUpDown1.Value) - 5 / 2
+                hL = NumericUpDown1.Value - 5 / 2
             End If
         Else
-            hL = Val(NumericUpDown1.Value)
+            hL = NumericUpDown1.Value
         End If
         ReDim E(6), EE(20)
         E(0).R = Y3(2) : E(0).I = X3(2)               '複素数につめる
