@@ -598,7 +598,7 @@ Public Class Form1
         Dim i As Short
 
         Dim Fx As Single, FY As Single, EL As Single
-        Dim EE(), E() As Complex '複素数
+        Dim E() As Complex '複素数
         Dim T1, T2, T3 As Complex   '複素数
         Dim Ax(), Ay(), Aa() As Double
         Dim Fg1(0 To 20) As Point
@@ -613,7 +613,7 @@ Public Class Form1
             hL = NumericUpDown1.Value
         End If
 
-        ReDim E(6), EE(20)
+        ReDim E(6)
         ReDim Ax(3), Ay(3), Aa(3)
         E(0).R = Y3(3) : E(0).I = X3(3)               '複素数につめる
         E(1).R = -(Y3(2) - Y3(3)) : E(1).I = X3(2) - X3(3)
@@ -635,10 +635,6 @@ Public Class Form1
             Fg1(i).Y = E(0).R - EL                         '描画Ｘ座標変換
             FY = Aa(3) * EL ^ 3 + Aa(2) * EL ^ 2 + Aa(1) * EL        '描画Ｙ
             Fg1(i).X = E(0).I + FY      '描画Ｙ座標変換
-            EE(i).R = EL : EE(i).I = -FY
-            If i = 0 Then T1.R = EL : T1.I = -FY
-            EE(i).R = EE(i).R - T1.R
-            EE(i).I = EE(i).I - T1.I
         Next
 
         '座標に変換
@@ -770,7 +766,7 @@ Public Class Form1
         Dim Fg(0 To 3) As Single
         Dim i As Short
         Dim Fx As Single, FY As Single, EL As Single
-        Dim EE(), E() As Complex '複素数
+        Dim E() As Complex '複素数
         Dim T1, T2, T3, T4 As Complex   '複素数
         Dim Fg1(0 To 20) As Point
         Static N3(1) As Short
@@ -783,7 +779,7 @@ Public Class Form1
         Else
             hL = NumericUpDown1.Value
         End If
-        ReDim E(6), EE(20)
+        ReDim E(6)
         E(0).R = Y3(2) : E(0).I = X3(2)               '複素数につめる
         E(1).R = -(Y3(1) - Y3(2)) : E(1).I = X3(1) - X3(2)
         E(2).R = -(Y3(0) - Y3(2)) : E(2).I = X3(0) - X3(2)
@@ -798,11 +794,6 @@ Public Class Form1
             Fg1(i).Y = E(0).R - EL                         '描画Ｘ座標変換
             FY = te * EL ^ 2 + tu * EL        '描画Ｙ
             Fg1(i).X = E(0).I + FY      '描画Ｙ座標変換
-            EE(i).R = EL : EE(i).I = FY
-            If i = 0 Then T1.R = EL : T1.I = FY
-            EE(i).R = EE(i).R - T1.R
-            EE(i).I = EE(i).I - T1.I
-
         Next
 
         '座標に変換
