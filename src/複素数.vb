@@ -45,7 +45,7 @@ Module 複素数
         ' -π/4 + π = 3π/4. The 1.0E-20 keeps A = 0 from dividing by zero, so B > 0 gives about
         ' π/2, and 0,0 gives 0.
         Return Math.Atan(B / (A + 1.0E-20)) - _
-                                                (A < 0) * 3.1415926 * ((B < 0) * 2 + 1)
+                                                (A < 0) * Math.PI * ((B < 0) * 2 + 1)
     End Function
 
     '*******************************************************************************
@@ -129,7 +129,7 @@ Module 複素数
     Public Function iRag(ByVal A As Complex) As Single
         ' Same quadrant rule as ImARG, applied to the Double fields and returned as Single.
         Return Math.Atan(A.I / (A.R + 1.0E-20)) - _
-                                            (A.R < 0) * 3.1415926 * ((A.I < 0) * 2 + 1)
+                                            (A.R < 0) * Math.PI * ((A.I < 0) * 2 + 1)
     End Function
 
     '*******************************************************************************
